@@ -383,6 +383,7 @@ Public Class mFrmMT5051
       '店選択情報クリア
       .mblnChk_Cancel = False
 
+      .glngIni担当者 = glngIni担当者
       .CntHP.mcntHP_NAME(8) = Format(glngIni担当者, "00000")
       .CntHP.mcntHP_Disp()
 

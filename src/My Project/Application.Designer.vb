@@ -1,0 +1,18 @@
+'****************************************************************************
+'* My.Application の起動設定（メインフォーム mFrmMT5051）
+'****************************************************************************
+Namespace My
+  Partial Friend Class MyApplication
+    Public Sub New()
+      MyBase.New(Global.Microsoft.VisualBasic.ApplicationServices.AuthenticationMode.Windows)
+      Me.IsSingleInstance = False
+      Me.EnableVisualStyles = True
+      Me.SaveMySettingsOnExit = False
+      Me.ShutDownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterMainFormCloses
+    End Sub
+
+    Protected Overrides Sub OnCreateMainForm()
+      Me.MainForm = Global.MT5051.mFrmMT5051
+    End Sub
+  End Class
+End Namespace
