@@ -166,6 +166,7 @@ Public Class clsCommDB
   Public Function pfcCSV_Write_Item(ByVal strPGMID As String, ByVal blnAppend As Boolean, ByVal strData As String) As Boolean
     Try
       Using sw As New StreamWriter(mstrCSV_Write_File_Name, blnAppend, mencSJIS)
+        sw.NewLine = vbCrLf
         sw.WriteLine(strData)
       End Using
       Return True

@@ -463,7 +463,7 @@ Public Class mFrmMT5051
         filStream.Close()
         ' On a read failure nothing is rewritten, so the broken file stays as it is on the next
         ' start.
-        Me.Close()
+        End
       End Try
 
     Else
