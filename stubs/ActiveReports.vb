@@ -466,7 +466,8 @@ Namespace DataDynamics.ActiveReports.Toolbar
 
     Public Sub New()
       Me.Dock = DockStyle.Top
-      Me.Height = 30
+      Me.AutoSize = True
+      Me.AutoSizeMode = AutoSizeMode.GrowAndShrink
       AddHandler Tools.Changed, AddressOf subRebuild
     End Sub
 
@@ -475,7 +476,8 @@ Namespace DataDynamics.ActiveReports.Toolbar
       For Each t As Button In Tools
         Dim tb As Button = t
         If tb.Caption = "" Then Continue For
-        Dim b As New System.Windows.Forms.Button With {.Text = tb.Caption, .AutoSize = True, .Font = Me.Font, .Tag = tb}
+        Dim b As New System.Windows.Forms.Button With {.Text = tb.Caption, .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink,
+          .Font = Me.Font, .Tag = tb, .TabStop = False}
         AddHandler b.Click, Sub() RaiseEvent ToolClick(Me, New ToolClickEventArgs(tb))
         Me.Controls.Add(b)
       Next

@@ -128,6 +128,11 @@ Public Module 試験共通
     Return 画面(Of T)() IsNot Nothing
   End Function
 
+  '**** 範囲画面だけが表示中（ほかの画面・メッセージなし） ****
+  Public Function 範囲表示() As Boolean
+    Return 表示中(Of Frmプリント範囲.mFrmプリント範囲)() AndAlso Application.OpenForms.Cast(Of Form).Count(Function(f) f.Visible) = 2
+  End Function
+
   '**** メッセージボックス（Mono の MsgBox 画面） ****
   Public Function fncメッセージ() As Form
     Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible And f.GetType.Name.Contains("MessageBox"))

@@ -260,17 +260,18 @@ Namespace Frmプリント範囲
         mtxtFrom(i).BackColor = SystemColors.Window
         mtxtTo(i).BackColor = SystemColors.Window
         If .mintFlag <> 1 Or i = 16 Then Return ""
+        Dim strName As String = Replace(Replace(.mstrName, ":", ""), "*", "").Trim
         Dim lngVal(1) As Long
         Dim txts() As NnsTextBox.NnsTextBox = If(.mintToTxtFlag = 1, {mtxtFrom(i), mtxtTo(i)}, {mtxtFrom(i)})
         For k As Integer = 0 To txts.Length - 1
           Dim strVal As String = txts(k).Text.Trim
           If Array.IndexOf(mintDate, i) >= 0 Then strVal = strVal.Replace("/", "")
           If strVal = "" OrElse Not strVal.All(Function(c) Char.IsDigit(c)) OrElse strVal.Length > 18 Then
-            strMsg = .mstrName.Trim & " 数字を入力してください。"
+            strMsg = strName & " 数字を入力してください。"
           ElseIf Array.IndexOf(mintDate, i) >= 0 AndAlso Not IsDate(Format(CLng(strVal), "0000/00/00")) Then
-            strMsg = .mstrName.Trim & " 日付が正しくありません。"
+            strMsg = strName & " 日付が正しくありません。"
           ElseIf CLng(strVal) < .mlngInitFrom Or CLng(strVal) > .mlngInitTo Then
-            strMsg = .mstrName.Trim & " " & .mlngInitFrom & "～" & .mlngInitTo & " の範囲で入力してください。"
+            strMsg = strName & " " & .mlngInitFrom & "～" & .mlngInitTo & " の範囲で入力してください。"
           Else
             lngVal(k) = CLng(strVal)
             Continue For
@@ -280,7 +281,7 @@ Namespace Frmプリント範囲
         Next
         If .mintToTxtFlag = 1 AndAlso lngVal(0) > lngVal(1) Then
           mtxtFrom(i).BackColor = Color.Pink
-          Return .mstrName.Trim & " 開始が終了を超えています。"
+          Return strName & " 開始が終了を超えています。"
         End If
       End With
       Return ""
