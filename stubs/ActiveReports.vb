@@ -170,7 +170,11 @@ Namespace DataDynamics.ActiveReports
     Protected Overrides Sub OnPrintPage(ByVal e As PrintPageEventArgs)
       MyBase.OnPrintPage(e)
       e.Graphics.PageUnit = GraphicsUnit.Display
-      If mintNext <= mintLast Then mDoc.DrawPage(e.Graphics, mintNext, 100.0F)
+      If mintNext <= mintLast Then
+        Using bmp As Bitmap = mDoc.RenderPage(mintNext, 150)
+          e.Graphics.DrawImage(bmp, 0, 0, mDoc.PageWidth * 100, mDoc.PageHeight * 100)
+        End Using
+      End If
       mintNext += 1
       e.HasMorePages = mintNext <= mintLast
     End Sub

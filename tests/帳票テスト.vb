@@ -80,7 +80,7 @@ Public Class 帳票テスト
     Assert.Equal({"ＰＤＦファイルを出力します。", "印刷が終了しました。"}, lst)
     Dim bytes() As Byte = File.ReadAllBytes(strPdf)
     Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(bytes, 0, 4))
-    Assert.Contains("Pages:          1", fncコマンド("pdfinfo", strPdf))
+    Assert.Matches("Pages:\s+1\n", fncコマンド("pdfinfo", strPdf))
     Assert.True(fnc最後の連番("即印字") > fnc最後の連番("ＰＤＦ"))
     Dim blnPrinted As Boolean = False
     For i As Integer = 1 To 60
