@@ -194,15 +194,18 @@ Public Module ModMT5051_Main
   End Function
 
   '******************************************************************************
-  '*　機能　　：　バイトカット（Shift_JIS で intByte バイト以内、全角を割らない）
+  '*　機能　　：　バイトカット（Shift_JIS で intByte バイトに切る。境目の全角は空白にする）
   '******************************************************************************
   Public Function Fncバイトカット(ByVal strData As String, ByVal intByte As Integer) As String
     Dim enc As Encoding = Encoding.GetEncoding("Shift_JIS")
     Dim intLen As Integer = 0
     Dim sb As New StringBuilder
     For Each c As Char In strData
+      If intLen + enc.GetByteCount(c.ToString) > intByte Then
+        sb.Append(Space(intByte - intLen))
+        Exit For
+      End If
       intLen += enc.GetByteCount(c.ToString)
-      If intLen > intByte Then Exit For
       sb.Append(c)
     Next
     Return sb.ToString

@@ -117,4 +117,24 @@ Public Class 帳票テスト
                   "得意先:/True", "選択タイプ　  選択なし/True", "False"}, lst)
   End Sub
 
+  '**** 専門店（その他名 999/52 = 1）：メーカー名と品番・カラー・サイズ、帳票ではメーカー名を 16 バイトで切る ****
+  <Fact>
+  Public Sub 専門店ではメーカーと品番カラーサイズを出す()
+    subリセット()
+    subSQL("INSERT INTO M_SNAME (KAISYA, MAIN, SUB, NM, VALUE1) VALUES (1, 999, 52, '専門店', 1); UPDATE M_MAKER SET NM = 'Aとても長いメーカー名' WHERE CD = 7;")
+    Dim strRow As String = ""
+    Dim lst As New List(Of String)
+    出力テスト.sub抽出して({
+      手順(Function() 表示中(Of FrmMT5051_抽出表示)(),
+        Sub()
+          Dim r As DataRow = gdtbMain_Disp.Rows(0)
+          strRow = CStr(r("MAKERNM") & "|" & r("HINCOSI"))
+          Dim rpt As New RptMT5051_Out
+          rpt.Run()
+          lst = fnc頁の文字(rpt.Document, 0).Where(Function(t) t.EndsWith("CK-01 001 01")).ToList
+        End Sub)})
+    Assert.Equal("Aとても長いメーカー名|CK-01 001 01", strRow)
+    Assert.Equal("Aとても長いメー  CK-01 001 01", lst(0))
+  End Sub
+
 End Class
