@@ -1,9 +1,10 @@
-Imports System.ComponentModel
+Imports System.Threading.Tasks
 Imports Npgsql
 
 '****************************************************************************
 '* モニター明細取得（売上明細を条件で読み、gdtbOutTableM で返す）
-'* 表示と同時に読込を始め、中止（F3・ボタン）で gblnCancel = True
+'* 表示と同時に別スレッドで読込を始め、中止（F3・ボタン）で gblnCancel = True
+'* （Mono は他の画面のモーダル表示中に無効にされた画面の Close を捨てるため DialogResult で閉じる）
 '****************************************************************************
 Public Class mFrmモニター明細
   Inherits Form
@@ -32,7 +33,8 @@ Public Class mFrmモニター明細
   Public mintTENPO_Free_MAX, mintBUMON_Free_MAX, mintSIIRE_Free_MAX, mintMAKER_Free_MAX, mintKISETU_Free_MAX As Integer
   Public mblnTenpoFree, mblnBumonFree, mblnSiireFree, mblnMakerFree, mblnKisetuFree As Boolean
 
-  Private WithEvents mWorker As New BackgroundWorker
+  Private mTask As Task(Of DataTable)
+  Private WithEvents mTimer As New Timer With {.Interval = 50}
   Private WithEvents cmdCancel As New Button With {.Text = "F3 中止"}
   Private mcmd As NpgsqlCommand
 
@@ -106,34 +108,38 @@ Public Class mFrmモニター明細
     Return cmd
   End Function
 
-  '**** 表示されたら読込開始 ****
+  '**** 表示されたら読込開始（終了はタイマーで見る） ****
   Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
     MyBase.OnVisibleChanged(e)
-    If Me.Visible And Not mWorker.IsBusy Then
+    If Me.Visible And mTask Is Nothing Then
       gblnCancel = False
       mcmd = fncSQL作成()
       mcmd.Connection = gcnnMate
-      mWorker.RunWorkerAsync(mcmd)
+      Dim cmd As NpgsqlCommand = mcmd
+      mTask = Task.Run(Function()
+                         Dim dtb As New DataTable
+                         Using da As New NpgsqlDataAdapter(cmd)
+                           da.Fill(dtb)
+                         End Using
+                         Return dtb
+                       End Function)
+      mTimer.Start()
     End If
   End Sub
 
-  Private Sub mWorker_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles mWorker.DoWork
-    Dim dtb As New DataTable
-    Using da As New NpgsqlDataAdapter(CType(e.Argument, NpgsqlCommand))
-      da.Fill(dtb)
-    End Using
-    e.Result = dtb
-  End Sub
-
-  Private Sub mWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles mWorker.RunWorkerCompleted
-    If Not Me.Visible Then Exit Sub
-    If e.Error IsNot Nothing Then
-      MsgBox(e.Error.Message)
-      gblnCancel = True
-    Else
-      gdtbOutTableM = CType(e.Result, DataTable)
+  Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
+    If Not mTask.IsCompleted Then Exit Sub
+    mTimer.Stop()
+    If Me.Visible Then
+      If mTask.IsFaulted Then
+        MsgBox(mTask.Exception.InnerException.Message)
+        gblnCancel = True
+      Else
+        gdtbOutTableM = mTask.Result
+      End If
+      Me.DialogResult = DialogResult.OK
     End If
-    Me.Close()
+    mTask = Nothing
   End Sub
 
   '**** 中止 ****
@@ -143,7 +149,7 @@ Public Class mFrmモニター明細
       mcmd.Cancel()
     Catch ex As Exception
     End Try
-    Me.Close()
+    Me.DialogResult = DialogResult.Cancel
   End Sub
 
   Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCancel.Click
