@@ -138,6 +138,10 @@ Public Class clsCommDB
     Using dlg As New SaveFileDialog
       dlg.Title = mstrCSV_Write_Title
       dlg.InitialDirectory = fncフルパス(mstrCSV_Write_Path)
+      Try
+        Directory.CreateDirectory(dlg.InitialDirectory)
+      Catch ex As Exception
+      End Try
       dlg.FileName = mstrCSV_Write_Name
       dlg.Filter = mstrCSV_Write_Filter
       If dlg.ShowDialog() <> DialogResult.OK Then

@@ -3,11 +3,9 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all DEBIAN_FRONTEND=noninteractive
-if ! command -v mono >/dev/null || ! command -v xdotool >/dev/null || ! command -v lpadmin >/dev/null; then
-  apt-get update -qq
-  apt-get install -y -qq mono-devel libmono-system-windows-forms4.0-cil xvfb xauth xdotool postgresql \
-    fonts-ipafont-gothic cups printer-driver-cups-pdf poppler-utils >/dev/null
-fi
+apt-get update -qq
+apt-get install -y -qq mono-devel libmono-system-windows-forms4.0-cil xvfb xauth xdotool postgresql \
+  fonts-ipafont-gothic cups printer-driver-cups-pdf poppler-utils >/dev/null
 service postgresql start >/dev/null
 for i in $(seq 30); do su postgres -c "psql -qtc 'SELECT 1'" >/dev/null 2>&1 && break; sleep 1; done
 su postgres -c "psql -qtc \"SELECT 1 FROM pg_roles WHERE rolname = 'mt5051'\"" | grep -q 1 ||

@@ -3,6 +3,7 @@ Namespace Frmプリント範囲
   '****************************************************************************
   '* 自由選択（店舗・部門・仕入先・メーカー・季節をチェックで選ぶ）
   '* 一覧はどの名前（mudtTENPO_SET など）からも同じ配列を指す
+  '* （繰り返し開くので Mono でも閉じられるよう DialogResult で閉じる）
   '****************************************************************************
   Public Class mFrm自由選択
     Inherits Form
@@ -38,7 +39,7 @@ Namespace Frmプリント範囲
       Me.KeyPreview = True
       Dim cmdExit As New Button With {.Text = "F1 戻る", .Bounds = New Rectangle(10, 350, 100, 30)}
       Dim cmdOK As New Button With {.Text = "F12 確定", .Bounds = New Rectangle(310, 350, 100, 30)}
-      AddHandler cmdExit.Click, Sub() Me.Close()
+      AddHandler cmdExit.Click, Sub() Me.DialogResult = DialogResult.Cancel
       AddHandler cmdOK.Click, Sub() sub確定()
       Me.Controls.AddRange(New Control() {dgvSEL, cmdExit, cmdOK})
     End Sub
@@ -84,11 +85,11 @@ Namespace Frmプリント範囲
       For i As Integer = 0 To mudtSET.Length - 1
         mudtSET(i).blnSEL = CBool(dtb.Rows(i)("選択"))
       Next
-      Me.Close()
+      Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub mFrm自由選択_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
-      If e.KeyCode = Keys.F1 Then Me.Close()
+      If e.KeyCode = Keys.F1 Then Me.DialogResult = DialogResult.Cancel
       If e.KeyCode = Keys.F12 Then sub確定()
     End Sub
 
