@@ -130,7 +130,7 @@ Public Class mFrmモニター明細
   Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
     If Not mTask.IsCompleted Then Exit Sub
     mTimer.Stop()
-    If Me.Visible Then
+    If Me.Visible And Not gblnCancel Then
       If mTask.IsFaulted Then
         MsgBox(mTask.Exception.InnerException.Message)
         gblnCancel = True

@@ -109,6 +109,40 @@ Public Class 実行テスト
     Assert.False(blnF9)
   End Sub
 
+  '**** 読込中の中止（F3）：結果を出さず範囲画面へ戻る（明細表をロックして読込を止めておく） ****
+  <Fact>
+  Public Sub 読込中にF3で中止する()
+    subリセット()
+    Dim blnResult As Boolean = False
+    Dim blnCancel As Boolean = False
+    Using cnn As New Npgsql.NpgsqlConnection()
+      sub自動実行(Sub() Application.Run(New mFrmMT5051),
+        手順(AddressOf 範囲表示, Sub()
+                                 cnn.ConnectionString = gobjCommDB.Xml初期設定.Xmlオラクル
+                                 cnn.Open()
+                                 Using cmd As New Npgsql.NpgsqlCommand("BEGIN; LOCK TABLE T_URIAGE IN ACCESS EXCLUSIVE MODE;", cnn)
+                                   cmd.ExecuteNonQuery()
+                                 End Using
+                                 sub入力(範囲.txt日付From, "2026/12/01")
+                                 sub入力(範囲.txt日付To, "2026/12/03")
+                                 subキー(範囲, Keys.F12)
+                                 blnResult = 表示中(Of FrmMT5051_抽出表示)()
+                                 blnCancel = gFrmモニター明細.gblnCancel
+                               End Sub),
+        手順(Function() 表示中(Of mFrmモニター明細)(), Sub()
+                                                   Threading.Thread.Sleep(500)
+                                                   subキー(画面(Of mFrmモニター明細)(), Keys.F3)
+                                                 End Sub),
+        手順(Function() 範囲表示() And blnCancel, Sub()
+                                                  cnn.Close()
+                                                  subキー(範囲, Keys.F1)
+                                                End Sub))
+    End Using
+    Assert.True(blnCancel)
+    Assert.False(blnResult)
+    Assert.Equal(0, gdtbMain.Rows.Count)
+  End Sub
+
   '**** 抽出条件：各項目の範囲が明細取得の条件になる（レジ・カラー・サイズ・季節は別番号の組） ****
   <Fact>
   Public Sub 各項目の範囲で明細を絞り込む()
