@@ -15,7 +15,6 @@ Namespace DataDynamics.ActiveReports
   '**** 集計種類 ****
   Public Enum SummaryRunning
     None = 0
-    Group = 1
     All = 2
   End Enum
 
@@ -255,7 +254,6 @@ Namespace DataDynamics.ActiveReports
 
   '**** 帳票本体 ****
   Public Class ActiveReport
-    Implements IDisposable
 
     Public Class FetchEventArgs
       Inherits EventArgs
@@ -416,9 +414,6 @@ Namespace DataDynamics.ActiveReports
         page.Items.Add(it)
       Next
     End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-    End Sub
   End Class
 
 End Namespace
@@ -428,7 +423,6 @@ Namespace DataDynamics.ActiveReports.Toolbar
   Public Enum ButtonStyle
     TextOnly = 0
     TextImage = 1
-    Image = 2
   End Enum
 
   '**** ツールバーのボタン ****
@@ -494,8 +488,6 @@ Namespace DataDynamics.ActiveReports.Viewer
 
   Public Enum ViewType
     Normal = 0
-    Multipage = 1
-    Continuous = 2
   End Enum
 
   Public Class TableOfContents
