@@ -172,7 +172,7 @@ Public Module ModMT5051_Main
     Return gobjMaker.fnc名称_get(intMaker)
   End Function
 
-  Private Function Fnc名称_Find(ByVal dtb As DataTable, ByVal objCD As Object) As String
+  Public Function Fnc名称_Find(ByVal dtb As DataTable, ByVal objCD As Object) As String
     If dtb.PrimaryKey.Length = 0 Then Return ""
     Dim drw As DataRow = dtb.Rows.Find(objCD)
     If drw Is Nothing Then Return ""

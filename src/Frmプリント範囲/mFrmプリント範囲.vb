@@ -331,21 +331,10 @@ Namespace Frmプリント範囲
       Select Case i
         Case 1 : Return gFnc店舗名称取得(CInt(lngCD))
         Case 6 : Return gFnc部門名称取得(CInt(lngCD))
-        Case 7
-          Dim drw As DataRow = If(gdtbSiire.PrimaryKey.Length = 0, Nothing, gdtbSiire.Rows.Find(CInt(lngCD)))
-          Return If(drw Is Nothing, "", CStr(drw("NM")))
+        Case 7 : Return Fnc名称_Find(gdtbSiire, CInt(lngCD))
         Case 8 : Return gFncメーカー名称取得(CInt(lngCD))
-        Case 9
-          With gobjSyohn
-            Call .sub商品_Clear_All()
-            .mudtSYOHN(0).mintKAISYA = gintIni会社
-            .mudtSYOHN(0).mlngCD = lngCD
-            Return If(.fnc商品_get(), .mudtSYOHN(0).mstrNM, "")
-          End With
-        Case 10
-          gobjKmf.mintKAISYA = gintIni会社
-          gobjKmf.mlngCd = lngCD
-          Return If(gobjKmf.fncKmf_Check(), gobjKmf.mstrKmf_Name, "")
+        Case 9 : Return My.Forms.mFrmMT5051.Fnc商品名称取得(0, lngCD)
+        Case 10 : Return My.Forms.mFrmMT5051.Fnc顧客名称取得(lngCD)
       End Select
       Return ""
     End Function
