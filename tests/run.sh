@@ -4,7 +4,7 @@ set -euo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all DEBIAN_FRONTEND=noninteractive
 apt-get update -qq
-apt-get install -y -qq mono-devel libmono-system-windows-forms4.0-cil xvfb xauth xdotool postgresql \
+apt-get install -y -qq mono-devel libmono-system-windows-forms4.0-cil xvfb xauth xdotool twm postgresql \
   fonts-ipafont-gothic cups printer-driver-cups-pdf poppler-utils >/dev/null
 service postgresql start >/dev/null
 for i in $(seq 30); do su postgres -c "psql -qtc 'SELECT 1'" >/dev/null 2>&1 && break; sleep 1; done

@@ -58,6 +58,60 @@ Public Class 起動テスト
     End Try
   End Sub
 
+  '**** X のキーだけの操作（別プロセス、ウィンドウマネージャーなしと twm）：F7 の保存ダイアログと帳票画面が ****
+  '**** 閉じた後も F1 が抽出表示に届き、次の F1 で終了する ****
+  <Fact>
+  Public Sub ダイアログを閉じた後もキーが画面に届く()
+    Dim fnc待つ = Function(fnc As Func(Of Boolean)) As Boolean
+                    For i As Integer = 1 To 100
+                      If fnc() Then Return True
+                      Threading.Thread.Sleep(200)
+                    Next
+                    Return False
+                  End Function
+    Dim fnc画面 = Function(strName As String) fncコマンド("xdotool", "search --onlyvisible --maxdepth 2 --name .").Split(CChar(vbLf)) _
+                    .Any(Function(strWin) fncコマンド("xdotool", "getwindowname " & strWin).StartsWith(strName))
+    Dim sub打鍵 = Sub(strKeys As String)
+                   For Each strKey As String In strKeys.Split(" "c)
+                     fncコマンド("xdotool", If(strKey.StartsWith("="), "type " & strKey.Substring(1), "key " & strKey))
+                     Threading.Thread.Sleep(300)
+                   Next
+                 End Sub
+    For Each blnWM As Boolean In {False, True}
+      subリセット()
+      sub画面定義(Nothing)
+      Dim strDir As String = Path.Combine(Path.GetTempPath, "mt5051_keys")
+      If Directory.Exists(strDir) Then Directory.Delete(strDir, True)
+      Dim obj As New clsCommDB With {.mstrPATH = gstrBin}
+      obj.pfc共通開始(Nothing)
+      obj.Xml初期設定.XmlPDF_PATH = strDir
+      obj.psb共通終了()
+      Dim prcWM As Process = If(blnWM, Process.Start(New ProcessStartInfo("twm") With {.UseShellExecute = False}), Nothing)
+      Using prc As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(gstrBin, "MT5051.exe") & """") With {.UseShellExecute = False})
+        Try
+          Dim strMode As String = If(blnWM, "twm：", "なし：")
+          Assert.True(fnc待つ(Function() fnc画面("MT5051")), strMode & "範囲画面")
+          fncコマンド("xdotool", "mousemove 640 512")
+          sub打鍵("ctrl+a =1 Tab ctrl+a =2 Tab Tab Tab ctrl+a =2026/12/01 Tab ctrl+a =2026/12/03 Tab F12")
+          Assert.True(fnc待つ(Function() fnc画面("FrmMT5051_")), strMode & "F12 で抽出表示")
+          sub打鍵("F7")
+          Assert.True(fnc待つ(Function() fnc画面("売上明細問合せＰＤＦ書出し")), strMode & "F7 で保存ダイアログ")
+          sub打鍵("Return")
+          Assert.True(fnc待つ(Function() Directory.Exists(strDir) AndAlso Directory.GetFiles(strDir, "*.PDF").Length = 1), strMode & "保存で PDF")
+          Threading.Thread.Sleep(2000)
+          sub打鍵("F1")
+          Assert.True(fnc待つ(Function() Not fnc画面("FrmMT5051_")), strMode & "ダイアログの後の F1 で抽出表示を閉じる")
+          sub打鍵("F1")
+          Assert.True(prc.WaitForExit(20000), strMode & "F1 で終了")
+          Assert.Equal(0, prc.ExitCode)
+        Finally
+          If Not prc.HasExited Then prc.Kill()
+          If prcWM IsNot Nothing Then prcWM.Kill()
+        End Try
+      End Using
+    Next
+  End Sub
+
   '**** 共通オブジェクト：メッセージ・CSV 書込（Shift_JIS・新規と追加）・設定の書戻し ****
   <Fact>
   Public Sub 共通オブジェクトの規則()
