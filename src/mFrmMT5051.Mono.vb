@@ -32,7 +32,7 @@ Partial Class mFrmMT5051
     Dim ptrType, ptrItems, ptrAfter, ptrProp As IntPtr
     Dim intFormat As Integer
     XGetWindowProperty(ptrDisp, ptrRoot, ptrAtom, IntPtr.Zero, New IntPtr(1), False, IntPtr.Zero, ptrType, intFormat, ptrItems, ptrAfter, ptrProp)
-    If ptrProp <> IntPtr.Zero Then XFree(ptrProp)
+    XFree(ptrProp)
     If ptrType = IntPtr.Zero Then XChangeProperty(ptrDisp, ptrRoot, ptrAtom, New IntPtr(33), 32, 0, IntPtr.Zero, 1)   'XA_WINDOW・PropModeReplace
     XCloseDisplay(ptrDisp)
   End Sub

@@ -63,26 +63,27 @@ Public Class 範囲画面テスト
                   "0,,9999,False,False"}, lst)
   End Sub
 
+  '**** パスワード画面（担当者・設定）が出たら番号を入れて OK ****
+  Private Function 手順パスワード(ByVal strPW As String) As 操作
+    Return 手順(Function() 表示中(Of mFrmPassWord)(), Sub()
+                                                      画面(Of mFrmPassWord)().txtPassWord.Text = strPW
+                                                      画面(Of mFrmPassWord)().AcceptButton.PerformClick()
+                                                    End Sub)
+  End Function
+
   '**** Shift+F1 担当者：マスターにあるコードだけ変更し、終了時に保存 ****
   <Fact>
   Public Sub 担当者を変更して終了時に保存する()
     subリセット()
     Dim lst As New List(Of String)
-    Dim fncPW As Func(Of mFrmPassWord) = Function() 画面(Of mFrmPassWord)()
     sub自動実行(Sub() Application.Run(New mFrmMT5051),
       手順(AddressOf 範囲表示, Sub() subキー(範囲, Keys.F1 Or Keys.Shift)),
-      手順(Function() fncPW() IsNot Nothing, Sub()
-                                             fncPW().txtPassWord.Text = "999"
-                                             fncPW().AcceptButton.PerformClick()
-                                           End Sub),
+      手順パスワード("999"),
       手順(AddressOf 範囲表示, Sub()
                                lst.Add(範囲.CntHP.mcntHP_NAME(8) & "," & 範囲.CntFP.mcntFPstrMsg)
                                subキー(範囲, Keys.F1 Or Keys.Shift)
                              End Sub),
-      手順(Function() fncPW() IsNot Nothing, Sub()
-                                             fncPW().txtPassWord.Text = "123"
-                                             fncPW().AcceptButton.PerformClick()
-                                           End Sub),
+      手順パスワード("123"),
       手順(AddressOf 範囲表示, Sub()
                                lst.Add(範囲.CntHP.mcntHP_NAME(8))
                                subキー(範囲, Keys.F1)
@@ -100,23 +101,16 @@ Public Class 範囲画面テスト
   Public Sub 設定画面はパスワードが合うときだけ開く()
     subリセット()
     Dim lst As New List(Of String)
-    Dim fncPW As Func(Of mFrmPassWord) = Function() 画面(Of mFrmPassWord)()
     sub自動実行(Sub() Application.Run(New mFrmMT5051),
       手順(AddressOf 範囲表示, Sub() subキー(範囲, Keys.F5 Or Keys.Shift)),
-      手順(Function() fncPW() IsNot Nothing, Sub()
-                                             fncPW().txtPassWord.Text = "1234"
-                                             fncPW().AcceptButton.PerformClick()
-                                           End Sub),
+      手順パスワード("1234"),
       手順(Function() fncメッセージ() IsNot Nothing, Sub() fncメッセージ().Close()),
       手順(AddressOf 範囲表示, Sub()
                                lst.Add("閉じた")
                                subキー(範囲, Keys.F5 Or Keys.Shift)
                              End Sub),
-      手順(Function() fncPW() IsNot Nothing, Sub()
-                                             fncPW().txtPassWord.Text = "5051"
-                                             fncPW().AcceptButton.PerformClick()
-                                           End Sub),
-      手順(Function() fncPW() Is Nothing And 表示中(Of FrmMT5051_設定)(), Sub()
+      手順パスワード("5051"),
+      手順(Function() Not 表示中(Of mFrmPassWord)() And 表示中(Of FrmMT5051_設定)(), Sub()
                                                                          Threading.Thread.Sleep(300)
                                                                          Application.DoEvents()
                                                                          lst.Add("開いた " & 表示中(Of FrmMT5051_設定)())
