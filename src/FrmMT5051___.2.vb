@@ -81,7 +81,7 @@ Public Class FrmMT5051_選択
         'ファンクションキー処理
         Select Case e.KeyCode
             Case Keys.F1
-                ' F1 and F12 act only while their button is visible.
+                ' F1 and F12 act only while their button is visible, and F12 only on a row.
                 If cmdExit.Visible = True Then
                     gblnReturn = False
                     glngOutCD = 0
@@ -91,7 +91,7 @@ Public Class FrmMT5051_選択
                     Me.Close()
                 End If
             Case Keys.F12
-                If cmdSelect.Visible = True Then
+                If cmdSelect.Visible = True And dgvSELECT.CurrentRow IsNot Nothing Then
                     'データ選択処理
                     subOutData_Set()
                     Me.Close()
@@ -123,6 +123,7 @@ Public Class FrmMT5051_選択
     '*　備　考　：　なし
     '*******************************************************************************
     Private Sub cmdSelect_Click(sender As Object, e As EventArgs) Handles cmdSelect.Click
+        If dgvSELECT.CurrentRow Is Nothing Then Exit Sub
         'データ選択処理
         subOutData_Set()
         Me.Close()
@@ -197,12 +198,12 @@ Public Class FrmMT5051_選択
 
 
     ''' <summary>
-    ''' Column 2 is the button column inserted by subDataGrid_Set; clicks on the text columns are
-    ''' ignored.
+    ''' Column 2 is the button column inserted by subDataGrid_Set; clicks on the text columns and on
+    ''' the header are ignored.
     ''' </summary>
     Private Sub dgvSELECT_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvSELECT.CellContentClick
         'データクリック処理
-        If e.ColumnIndex = 2 Then
+        If e.ColumnIndex = 2 And e.RowIndex >= 0 Then
             'データ選択処理
             gblnReturn = True
             glngOutCD = CLng(dgvSELECT.CurrentRow.Cells("CD").Value)
@@ -212,6 +213,7 @@ Public Class FrmMT5051_選択
     End Sub
 
     Private Sub dgvSELECT_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvSELECT.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub 'ヘッダー
         'データ選択処理
         gblnReturn = True
         glngOutCD = CLng(dgvSELECT.CurrentRow.Cells("CD").Value)

@@ -920,6 +920,7 @@ Public Class FrmMT5051_抽出表示
                     '--------------------
                     gintPrintType = 1
                     mcFrmRptPrint.ShowDialog()
+                    mcFrmRptPrint.Dispose()
                     mcFrmRptPrint = Nothing
                     '--------------------
                 End If
@@ -942,6 +943,7 @@ Public Class FrmMT5051_抽出表示
                     '--------------------
                     gintPrintType = 2
                     mcFrmRptPrint.ShowDialog()
+                    mcFrmRptPrint.Dispose()
                     mcFrmRptPrint = Nothing
                     '--------------------
 
@@ -974,6 +976,7 @@ Public Class FrmMT5051_抽出表示
                         '--------------------
                         gintPrintType = 3
                         mcFrmRptPrint.ShowDialog()
+                        mcFrmRptPrint.Dispose()
 
 
                         mcFrmRptPrint = Nothing
@@ -1051,6 +1054,7 @@ Public Class FrmMT5051_抽出表示
 
     Private Sub dgvMT5051_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvMT5051.CellContentClick
 
+        If e.RowIndex < 0 Then Exit Sub 'ヘッダー
         Select Case gintRbn1_Type
 
             Case 1, 2
@@ -1076,6 +1080,7 @@ Public Class FrmMT5051_抽出表示
 
     Private Sub dgvMT5051_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvMT5051.CellDoubleClick
 
+        If e.RowIndex < 0 Then Exit Sub 'ヘッダー
         Call subDENP_DISP()
 
     End Sub
@@ -1158,6 +1163,7 @@ Public Class FrmMT5051_抽出表示
             .ShowDialog()
         End With
 
+        mFrmDENP_DISP.Dispose()
         mFrmDENP_DISP = Nothing
 
     End Sub

@@ -1191,6 +1191,7 @@ Public Class mFrmMT5051
             End If
           End With
         Else
+          glngSELECTCD = CLng(gdtbMain_Kyaku.Rows(0)("CD"))
           Call subgdtbMain_To_dtbMain_Disp(3, 0)
           Call sub分析表示実行()
         End If
@@ -1213,6 +1214,7 @@ Public Class mFrmMT5051
             End If
           End With
         Else
+          glngSELECTCD = CLng(gdtbMain_Syohn.Rows(0)("CD"))
           Call subgdtbMain_To_dtbMain_Disp(3, 0)
           Call sub分析表示実行()
         End If
@@ -1943,6 +1945,7 @@ Public Class mFrmMT5051
           Dim oFrm設定 As FrmMT5051_設定
           oFrm設定 = New FrmMT5051_設定
           oFrm設定.ShowDialog()
+          oFrm設定.Dispose()
           oFrm設定 = Nothing
 
           .CntFP.cntsubFP_Disp(1)

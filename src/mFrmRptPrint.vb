@@ -45,8 +45,14 @@ Public Class mFrmRptPrint
                 ' in the print dialog.
                 If gstrIniプリンター = "" Or gstrIniプリンター = "NON" Then
 
-                    rpt新入社員.Run(False)
-                    rpt新入社員.Document.Print(True, True, False)
+                    Select Case gintRbn1_Type
+                        Case 1, 2
+                            rpt新入社員_A.Run(False)
+                            rpt新入社員_A.Document.Print(True, True, False)
+                        Case 3
+                            rpt新入社員.Run(False)
+                            rpt新入社員.Document.Print(True, True, False)
+                    End Select
                 Else
 
                     ' The name must match an installed printer exactly, or nothing prints in this

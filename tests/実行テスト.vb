@@ -80,10 +80,30 @@ Public Class 実行テスト
                                                      strSel = 画面(Of FrmMT5051_抽出表示)().lblSELECTCD.Text & " " & 画面(Of FrmMT5051_抽出表示)().lblSELECTNM.Text
                                                      subキー(画面(Of FrmMT5051_抽出表示)(), Keys.F1)
                                                    End Sub),
+      手順(AddressOf 範囲表示, Sub()
+                               sub入力(範囲.txt得意先From, "1001")
+                               sub入力(範囲.txt得意先To, "1001")
+                               subキー(範囲, Keys.F12)
+                             End Sub),
+      手順(Function() 表示中(Of FrmMT5051_抽出表示)(), Sub()
+                                                     strSel &= "/" & 画面(Of FrmMT5051_抽出表示)().lblSELECTCD.Text & " " & 画面(Of FrmMT5051_抽出表示)().lblSELECTNM.Text
+                                                     subキー(画面(Of FrmMT5051_抽出表示)(), Keys.F1)
+                                                   End Sub),
       手順(AddressOf 範囲表示, Sub() subキー(範囲, Keys.F1)))
     Assert.Equal({"1001 青木様", "1002 井上様", "1003 上田様"}, lst選択)
     Assert.Equal({1002L, 1002L, 1002L}, lst顧客)
-    Assert.Equal("1002 井上様", strSel)
+    '顧客が 1 人だけなら一覧を出さず、その顧客を選択欄に出す
+    Assert.Equal("1002 井上様/1001 青木様", strSel)
+    '行のない一覧では F12 でも選ばず、開いたまま
+    Dim blnOpen As Boolean = False
+    gFrm選択.gdtbTable = gdtbMain_Kyaku.Clone
+    sub自動実行(Sub() gFrm選択.ShowDialog(),
+      手順(Function() 表示中(Of FrmMT5051_選択)(), Sub() subキー(gFrm選択, Keys.F12)),
+      手順(Function() True, Sub()
+                              blnOpen = gFrm選択.Visible
+                              subキー(gFrm選択, Keys.F1)
+                            End Sub))
+    Assert.True(blnOpen)
   End Sub
 
   '**** 該当なし：メッセージ 15、F9 は無効のまま ****

@@ -89,7 +89,23 @@ Public Class 帳票テスト
       Threading.Thread.Sleep(500)
     Next
     Assert.True(blnPrinted, "CUPS の PDF が出ていない")
+    '顧客選択で印刷先なし：印刷画面に渡る帳票は _A（題に選択名）、取消で戻る
+    subリセット()
+    出力テスト.sub抽出して({
+      手順(Function() 表示中(Of FrmMT5051_抽出表示)(), Sub() subキー(抽出, Keys.F6)),
+      手順(Function() fnc印刷画面() IsNot Nothing,
+        Sub()
+          Dim dlg As Form = fnc印刷画面()
+          Dim prt As Object = dlg.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg).Document
+          lst = fnc頁の文字(prt.GetType.GetField("mDoc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(prt), 0)
+          dlg.DialogResult = DialogResult.Cancel
+        End Sub)}, 1)
+    Assert.Contains("売上明細問合せ(顧客選択)", lst)
   End Sub
+
+  Private Shared Function fnc印刷画面() As Form
+    Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible And f.Text = "Print")
+  End Function
 
   '**** 条件欄（定義の位置順）と頁数（明細 70 行で 3 頁） ****
   <Fact>
