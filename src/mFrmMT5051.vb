@@ -6,7 +6,7 @@ Imports System.Xml.Serialization
 Imports GrapeCity.Win.MultiRow
 Imports GrapeCity.Win.ElTabelle
 Imports GrapeCity.Win.ElTabelle.Splitting
-Imports ActiveReports.Export.Pdf
+Imports DataDynamics.ActiveReports.Export.Pdf
 
 ''' <summary>
 ''' This form never shows a screen of its own: it is disabled, tiny and kept out of the taskbar. It

@@ -678,10 +678,3 @@ Namespace DataDynamics.ActiveReports.Export.Pdf
   End Class
 
 End Namespace
-
-Namespace ActiveReports.Export.Pdf
-  '旧名前空間（Imports 行が指す）。PDF 出力は DataDynamics 側と同じ。
-  Public Class PdfExport
-    Inherits Global.DataDynamics.ActiveReports.Export.Pdf.PdfExport
-  End Class
-End Namespace
