@@ -12,7 +12,7 @@ Public Class mFrmRptPrint
 
 #Region "VIEW画面表示"
 
-    Private Sub mFrmRptPrint_get_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub mFrmRptPrint_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ''**************************************
         ''** ロード時処理
         ''**************************************
@@ -31,10 +31,10 @@ Public Class mFrmRptPrint
                 ' rendered.
                 gobjCommDB.psbログ出力("mFrmRptPrint," + Replace(Replace(gHeaderTitle, "　", ""), " ", "") + "プレビュー " + ",文書管理連番 :" & Format(gobjCommDB.mintPrintSEQ_999, "00000000") + ",担当者 : " & Format(gFrmプリント範囲.glngIni担当者, "####0"))
             Case 2
-                Dim rpt新入社員 As New RptMT5051_Out
-                Dim rpt新入社員_A As New RptMT5051_Out_A
+                Dim Rpt_MT5051_Out As New RptMT5051_Out
+                Dim Rpt_MT5051_Out_A As New RptMT5051_Out_A
                 Dim _Chk As Boolean = False
-                Viewer1.Document = rpt新入社員.Document
+                Viewer1.Document = Rpt_MT5051_Out.Document
 
                 ' A blank printer name keeps the stored printer, and a non-blank one replaces it.
                 If gstrPrinterNm.Trim = "" Then
@@ -47,11 +47,11 @@ Public Class mFrmRptPrint
 
                     Select Case gintRbn1_Type
                         Case 1, 2
-                            rpt新入社員_A.Run(False)
-                            rpt新入社員_A.Document.Print(True, True, False)
+                            Rpt_MT5051_Out_A.Run(False)
+                            Rpt_MT5051_Out_A.Document.Print(True, True, False)
                         Case 3
-                            rpt新入社員.Run(False)
-                            rpt新入社員.Document.Print(True, True, False)
+                            Rpt_MT5051_Out.Run(False)
+                            Rpt_MT5051_Out.Document.Print(True, True, False)
                     End Select
                 Else
 
@@ -64,15 +64,15 @@ Public Class mFrmRptPrint
                                 ' Types 1 and 2 use the _A layout, and type 3 uses the plain
                                 ' layout.
                                 Case 1, 2
-                                    rpt新入社員_A.Document.Printer.PrinterName = gstrIniプリンター
-                                    rpt新入社員_A.Run(False)
-                                    rpt新入社員_A.Document.Print(False, False, False)
+                                    Rpt_MT5051_Out_A.Document.Printer.PrinterName = gstrIniプリンター
+                                    Rpt_MT5051_Out_A.Run(False)
+                                    Rpt_MT5051_Out_A.Document.Print(False, False, False)
                                     _Chk = True
                                     Exit For
                                 Case 3
-                                    rpt新入社員.Document.Printer.PrinterName = gstrIniプリンター
-                                    rpt新入社員.Run(False)
-                                    rpt新入社員.Document.Print(False, False, False)
+                                    Rpt_MT5051_Out.Document.Printer.PrinterName = gstrIniプリンター
+                                    Rpt_MT5051_Out.Run(False)
+                                    Rpt_MT5051_Out.Document.Print(False, False, False)
                                     _Chk = True
                                     Exit For
                             End Select
@@ -86,11 +86,11 @@ Public Class mFrmRptPrint
 
                         Select Case gintRbn1_Type
                             Case 1, 2
-                                rpt新入社員_A.Run(False)
-                                rpt新入社員_A.Document.Print(True, True, False)
+                                Rpt_MT5051_Out_A.Run(False)
+                                Rpt_MT5051_Out_A.Document.Print(True, True, False)
                             Case 3
-                                rpt新入社員.Run(False)
-                                rpt新入社員.Document.Print(True, True, False)
+                                Rpt_MT5051_Out.Run(False)
+                                Rpt_MT5051_Out.Document.Print(True, True, False)
                         End Select
 
                     End If
@@ -100,26 +100,26 @@ Public Class mFrmRptPrint
                 Me.Close()
                 gobjCommDB.psbログ出力("mFrmRptPrint," + Replace(Replace(gHeaderTitle, "　", ""), " ", "") + "即印字 " + ",文書管理連番 :" & Format(gobjCommDB.mintPrintSEQ_999, "00000000") + ",担当者 : " & Format(gFrmプリント範囲.glngIni担当者, "####0"))
             Case 3
-                Dim Rpt_MT5040_Out As New RptMT5051_Out
-                Dim Rpt_MT5040_Out_A As New RptMT5051_Out_A
-                Viewer1.Document = Rpt_MT5040_Out.Document
+                Dim Rpt_MT5051_Out As New RptMT5051_Out
+                Dim Rpt_MT5051_Out_A As New RptMT5051_Out_A
+                Viewer1.Document = Rpt_MT5051_Out.Document
 
                 Select Case gintRbn1_Type
 
                     Case 1, 2
-                        Rpt_MT5040_Out_A.Run()
+                        Rpt_MT5051_Out_A.Run()
 
                     Case 3
-                        Rpt_MT5040_Out.Run()
+                        Rpt_MT5051_Out.Run()
 
                 End Select
 
                 '■ＰＤＦ出力
                 If gintRbn1_Type = 1 Or gintRbn1_Type = 2 Then
                     ' The PDF is written to the path held in mstrCSV_Write_File_Name.
-                    PdfExport1.Export(Rpt_MT5040_Out_A.Document, gobjCommDB.mstrCSV_Write_File_Name)
+                    PdfExport1.Export(Rpt_MT5051_Out_A.Document, gobjCommDB.mstrCSV_Write_File_Name)
                 Else
-                    PdfExport1.Export(Rpt_MT5040_Out.Document, gobjCommDB.mstrCSV_Write_File_Name)
+                    PdfExport1.Export(Rpt_MT5051_Out.Document, gobjCommDB.mstrCSV_Write_File_Name)
                 End If
                 Me.Close()
                 gobjCommDB.psbログ出力("mFrmRptPrint," + Replace(Replace(gHeaderTitle, "　", ""), " ", "") + "ＰＤＦ " + ",文書管理連番 :" & Format(gobjCommDB.mintPrintSEQ_999, "00000000") + ",担当者 : " & Format(gFrmプリント範囲.glngIni担当者, "####0"))
@@ -136,32 +136,32 @@ Public Class mFrmRptPrint
     'スレッドの実行内容
     Private Sub subCreateRun()
         '帳票インスタンス生成
-        Dim Rpt_MT5020_Check As New RptMT5051_Out
-        Dim Rpt_MT5020_Preview As New RptMT5051_Out_A
+        Dim Rpt_MT5051_Out As New RptMT5051_Out
+        Dim Rpt_MT5051_Out_A As New RptMT5051_Out_A
 
         Select Case gintRbn1_Type
 
             Case 1, 2
-                Viewer1.Document = Rpt_MT5020_Preview.Document
+                Viewer1.Document = Rpt_MT5051_Out_A.Document
                 If gintIniTotalPage = 1 Then
                     '全ページプレビュー表示
-                    Rpt_MT5020_Preview.Run(True)
+                    Rpt_MT5051_Out_A.Run(True)
                 Else
-                    Rpt_MT5020_Preview.Run()
+                    Rpt_MT5051_Out_A.Run()
                 End If
             Case 3
-                Viewer1.Document = Rpt_MT5020_Check.Document
+                Viewer1.Document = Rpt_MT5051_Out.Document
                 If gintIniTotalPage = 1 Then
                     '全ページプレビュー表示
-                    Rpt_MT5020_Check.Run(True)
+                    Rpt_MT5051_Out.Run(True)
                 Else
-                    Rpt_MT5020_Check.Run()
+                    Rpt_MT5051_Out.Run()
                 End If
         End Select
 
     End Sub
 
-    Private Sub rptmFrmRptPrint_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub mFrmRptPrint_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         With Me
             .StartPosition = FormStartPosition.CenterScreen
             .MaximizeBox = False                            '//最大化釦の無効
@@ -187,14 +187,14 @@ Public Class mFrmRptPrint
             ' The insert position counts from the toolbar as it is after the two removals above.
             Viewer1.Toolbar.Tools.Insert(20, p_印刷)     '印刷
 
-            Dim _終了罫 As New DataDynamics.ActiveReports.Toolbar.Button
-            With _終了罫
+            Dim p_終了 As New DataDynamics.ActiveReports.Toolbar.Button
+            With p_終了
                 .Caption = "F1 終了"
                 .ToolTip = "終了"
                 .ButtonStyle = DataDynamics.ActiveReports.Toolbar.ButtonStyle.TextOnly
                 .Id = 444
             End With
-            Viewer1.Toolbar.Tools.Insert(2, _終了罫)            '終了
+            Viewer1.Toolbar.Tools.Insert(2, p_終了)            '終了
         End With
     End Sub
 
@@ -209,7 +209,7 @@ Public Class mFrmRptPrint
         End If
     End Sub
     'クリックＩＤで判断
-    Private Sub virPrtViewer_ToolClick(ByVal sender As Object, ByVal e As DataDynamics.ActiveReports.Toolbar.ToolClickEventArgs) _
+    Private Sub Viewer1_ToolClick(ByVal sender As Object, ByVal e As DataDynamics.ActiveReports.Toolbar.ToolClickEventArgs) _
                                        Handles Viewer1.ToolClick
         ' These Ids must match the ones given to the print and exit buttons in the Shown handler.
         If e.Tool.Id = 333 Then 'F9
