@@ -1022,9 +1022,7 @@ Public Class FrmMT5051_抽出表示
     '備考          ：
     '******************************************************************************
     Private Function fnc実行条件チェック() As Boolean
-        Dim intChkCnt As Integer
         Dim blnExecution As Boolean = True
-        intChkCnt = 0
 
         Return blnExecution
     End Function
@@ -1308,49 +1306,49 @@ Public Class FrmMT5051_抽出表示
         ' Field order here must match fncCSV_Write_Item. The first three fields swap the same way
         ' on gintRbn3_Type, and both routines give 16 fields, or 18 when gintsenmon is 1.
         If gintRbn3_Type = 1 Then
-            strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm1 & ",")
-            strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm2 & ",")
-            strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm3 & ",")
+            strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm1 & ","
+            strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm2 & ","
+            strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm3 & ","
         Else
-            strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm2 & ",")
-            strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm3 & ",")
-            strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm1 & ",")
+            strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm2 & ","
+            strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm3 & ","
+            strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm1 & ","
 
         End If
 
-        strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm4 & ",")
+        strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm4 & ","
 
 
-        strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm5 & ",")
-        strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm6 & ",")
-        strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm7 & ",")
-        strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm8 & ",")
-        strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm9 & ",")
-        strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm10 & ",")
+        strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm5 & ","
+        strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm6 & ","
+        strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm7 & ","
+        strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm8 & ","
+        strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm9 & ","
+        strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm10 & ","
 
-        strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm11 & ",")
-        strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm12 & ",")
+        strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm11 & ","
+        strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm12 & ","
 
 
         If gintsenmon = 1 Then
             If (gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm17) = "" Then
-                strOutputData = strOutputData & CStr("メーカー名称") & ","
-                strOutputData = strOutputData & CStr("品番・カラー・サイズ") & ","
+                strOutputData = strOutputData & "メーカー名称" & ","
+                strOutputData = strOutputData & "品番・カラー・サイズ" & ","
             Else
 
-                strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm18 & ",")
-                strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm19 & ",")
+                strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm18 & ","
+                strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm19 & ","
             End If
 
         End If
 
         ' Like the detail lines, the title line ends with a comma after its last field.
-        strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm13 & ",")
+        strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm13 & ","
 
-        strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm14 & ",")
+        strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm14 & ","
 
-        strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm15 & ",")
-        strOutputData = strOutputData & CStr(gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm16 & ",")
+        strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm15 & ","
+        strOutputData = strOutputData & gudt帳票ヘッダー項目Data(vntID).mstrHeaderNm16 & ","
 
         'データ書込み
         If gobjCommDB.pfcCSV_Write_Item(gstrPGMID, True, strOutputData) Then
@@ -1370,12 +1368,11 @@ Public Class FrmMT5051_抽出表示
         Dim int行数 As Integer
         Dim vntID As Integer
         Dim dr As DataRow
-        Dim mstrOutputData As String
+        Dim strOutputData As String
 
         int行数 = gdtbMain_Disp.Rows.Count
 
         vntID = 0
-        Dim Frmプリント範囲 As Frmプリント範囲.mFrmプリント範囲 = gFrmプリント範囲
 
         ' An empty table sets the bar maximum to -1 and skips the loop. The function then returns
         ' True, leaving only the header and title lines in the file.
@@ -1394,58 +1391,58 @@ Public Class FrmMT5051_抽出表示
             ' Rows are taken in table order. A sort made by clicking a grid header does not change
             ' the order of the CSV.
             dr = gdtbMain_Disp.Rows(vntID)
-            mstrOutputData = ""
+            strOutputData = ""
 
 
 
             If gintRbn3_Type = 1 Then
                 ' SDATE is padded to eight digits, e.g. 1234567 becomes 01234567. Whether it comes
                 ' before or after the store pair depends on gintRbn3_Type, matching the title row.
-                mstrOutputData = mstrOutputData & Format(CInt(dr("SDATE")), "00000000") & ","
+                strOutputData = strOutputData & Format(CInt(dr("SDATE")), "00000000") & ","
                 ' CStr of a DBNull field fails, so every field read in this loop must be non-null
                 ' in gdtbMain_Disp.
-                mstrOutputData = mstrOutputData & CStr(dr("TENPO")) & ","
-                mstrOutputData = mstrOutputData & CStr(dr("TENPONM")) & ","
+                strOutputData = strOutputData & CStr(dr("TENPO")) & ","
+                strOutputData = strOutputData & CStr(dr("TENPONM")) & ","
 
             Else
-                mstrOutputData = mstrOutputData & CStr(dr("TENPO")) & ","
-                mstrOutputData = mstrOutputData & CStr(dr("TENPONM")) & ","
-                mstrOutputData = mstrOutputData & Format(CInt(dr("SDATE")), "00000000") & ","
+                strOutputData = strOutputData & CStr(dr("TENPO")) & ","
+                strOutputData = strOutputData & CStr(dr("TENPONM")) & ","
+                strOutputData = strOutputData & Format(CInt(dr("SDATE")), "00000000") & ","
             End If
 
-            mstrOutputData = mstrOutputData & CStr(dr("KUBNNM")) & ","
+            strOutputData = strOutputData & CStr(dr("KUBNNM")) & ","
 
             ' "#0" writes no thousands separator, unlike the grid's "#,##0" columns. For example,
             ' 12345 is written as 12345 where the screen shows 12,345.
-            mstrOutputData = mstrOutputData & Format(CInt(dr("REGNO")), "#0") & ","
-            mstrOutputData = mstrOutputData & Format(CInt(dr("DENP")), "#0") & ","
+            strOutputData = strOutputData & Format(CInt(dr("REGNO")), "#0") & ","
+            strOutputData = strOutputData & Format(CInt(dr("DENP")), "#0") & ","
 
             ' KYAKU and JAN are converted with CLng, because a value above 2,147,483,647 would
             ' overflow CInt. The other numeric fields go through CInt and are held to that limit.
-            mstrOutputData = mstrOutputData & Format(CLng(dr("KYAKU")), "#0") & ","
-            mstrOutputData = mstrOutputData & CStr(dr("KYAKUNM")) & ","
+            strOutputData = strOutputData & Format(CLng(dr("KYAKU")), "#0") & ","
+            strOutputData = strOutputData & CStr(dr("KYAKUNM")) & ","
 
-            mstrOutputData = mstrOutputData & Format(CInt(dr("BUMON")), "#0") & ","
-            mstrOutputData = mstrOutputData & CStr(dr("BUMONNM")) & ","
+            strOutputData = strOutputData & Format(CInt(dr("BUMON")), "#0") & ","
+            strOutputData = strOutputData & CStr(dr("BUMONNM")) & ","
 
-            mstrOutputData = mstrOutputData & Format(CLng(dr("JAN")), "#0") & ","
-            mstrOutputData = mstrOutputData & CStr(dr("JANNM")) & ","
+            strOutputData = strOutputData & Format(CLng(dr("JAN")), "#0") & ","
+            strOutputData = strOutputData & CStr(dr("JANNM")) & ","
 
             If gintsenmon = 1 Then
 
-                mstrOutputData = mstrOutputData & CStr(dr("MAKERNM")) & ","
+                strOutputData = strOutputData & CStr(dr("MAKERNM")) & ","
 
-                mstrOutputData = mstrOutputData & CStr(dr("HINCOSI")) & ","
+                strOutputData = strOutputData & CStr(dr("HINCOSI")) & ","
             End If
 
-            mstrOutputData = mstrOutputData & Format(CInt(dr("KOSU")), "#0") & ","
-            mstrOutputData = mstrOutputData & Format(CInt(dr("UKIN")), "#0") & ","
+            strOutputData = strOutputData & Format(CInt(dr("KOSU")), "#0") & ","
+            strOutputData = strOutputData & Format(CInt(dr("UKIN")), "#0") & ","
 
-            mstrOutputData = mstrOutputData & Format(CInt(dr("URKEI")), "#0") & ","
-            mstrOutputData = mstrOutputData & Format(CInt(dr("NEBK")), "#0") & ","
+            strOutputData = strOutputData & Format(CInt(dr("URKEI")), "#0") & ","
+            strOutputData = strOutputData & Format(CInt(dr("NEBK")), "#0") & ","
 
             'CSVファイルにデータを書き込む 
-            If Not gobjCommDB.pfcCSV_Write_Item(gstrPGMID, True, mstrOutputData) Then
+            If Not gobjCommDB.pfcCSV_Write_Item(gstrPGMID, True, strOutputData) Then
                 'ファイルへの書込が失敗した時 
                 With gobjCommDB
                     If .FncGET_MSG(20, 20) Then
@@ -1462,13 +1459,12 @@ Public Class FrmMT5051_抽出表示
 
         Next
 
-        Frmプリント範囲 = Nothing
     End Function
     ''' <summary>
     ''' Ranks 3, 2, 1 and 0 map to A, B, C and Z, in lower case when intType is not 1. Any other
     ''' rank returns an empty string.
     ''' </summary>
-    Private Function FncRANK_Nmae(ByVal intType As Integer, ByVal intRanku As Integer) As String
+    Private Function FncRANK_Name(ByVal intType As Integer, ByVal intRanku As Integer) As String
         Dim StrRANK As String = ""
 
         If intType = 1 Then

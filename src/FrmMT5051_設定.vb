@@ -31,7 +31,7 @@ Public Class FrmMT5051_設定
         '***** フッタメニュー表示 *****
         'フッタメニュー設定
         CntFP.mcntFPintF_FUNC(0) = True
-        CntFP.mcntFPintF_FUNC(1) = True
+        CntFP.mcntFPintF_FUNC(F終了) = True
 
         '各ボタンの表示
         CntFP.mcntFPstrL_NAME(F終了) = "F1"

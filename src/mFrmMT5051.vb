@@ -1144,7 +1144,7 @@ Public Class mFrmMT5051
 
   End Sub
   Private Sub sub表示実行()
-    Dim lngSELECTCD As Long = 0.0
+    Dim lngSELECTCD As Long = 0
 
 
     With gFrmプリント範囲
@@ -1925,7 +1925,6 @@ Public Class mFrmMT5051
   ''' </summary>
   Private Sub gFrmプリント範囲_Out(ByVal e As Integer)
 
-    Dim NewFrm As mFrmRptPrint = New mFrmRptPrint
     Dim result As DialogResult
 
     With gFrmプリント範囲
