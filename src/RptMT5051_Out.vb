@@ -12,7 +12,7 @@ Public Class RptMT5051_Out
     ''' every row to print before the report is constructed. Rows added later are never fetched, and
     ''' removing rows afterwards makes FetchData index past the end.
     ''' </summary>
-    Dim mintDitailMax As Integer = gdtbMain_Disp.Rows.Count
+    Dim mintDetailMax As Integer = gdtbMain_Disp.Rows.Count
     Dim mintMaxPage As Integer
     Dim mintPage As Integer
     Dim mbln1LinePrint As Boolean
@@ -330,7 +330,7 @@ Public Class RptMT5051_Out
 #Region "セクションイベント"
     Private Sub RptMT5051_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles MyBase.FetchData
         '終端
-        If mintI > mintDitailMax - 1 Then
+        If mintI > mintDetailMax - 1 Then
             eArgs.EOF = True   '@0814
             Exit Sub
         End If
@@ -443,7 +443,7 @@ Public Class RptMT5051_Out
         Dim intmax As Integer
         varSortStr = " POSY "
 
-        Call subdtbTilet_New_Set(dtbTitle_O)
+        Call subdtbTitle_New_Set(dtbTitle_O)
         ' intmax starts at -1 and Sub検索条件格納 increments it once per added row, so afterwards it
         ' equals the row count minus one.
         intmax = -1
@@ -579,7 +579,7 @@ Public Class RptMT5051_Out
     '----------------------------------------------
     '検索結果タイトル処理
     '-----------------------------------------------
-    Private Sub subdtbTilet_New_Set(ByRef dtbtitle As DataTable)
+    Private Sub subdtbTitle_New_Set(ByRef dtbtitle As DataTable)
         dtbtitle.Clear()
         dtbtitle.Columns.Add("NAME", GetType(String))
         dtbtitle.Columns.Add("POSY", GetType(Integer))

@@ -26,7 +26,7 @@ Public Class RptMT5051_Out_A
     ''' InitializeReport. gdtbMain_Disp must already hold every row to print at that point. Rows
     ''' added later are never fetched, and with zero rows the first FetchData ends the report.
     ''' </summary>
-    Dim mintDitailMax As Integer = ModMT5051_Main.gdtbMain_Disp.Rows.Count ' 印字件数
+    Dim mintDetailMax As Integer = ModMT5051_Main.gdtbMain_Disp.Rows.Count ' 印字件数
     Dim mintMaxPage As Integer
     Dim mintPage As Integer
     Dim mbln1LinePrint As Boolean
@@ -46,7 +46,7 @@ Public Class RptMT5051_Out_A
 #End Region
 
     ''' <summary>
-    ''' Field initializers, including mintDitailMax, run before InitializeReport is called here.
+    ''' Field initializers, including mintDetailMax, run before InitializeReport is called here.
     ''' </summary>
     Public Sub New()
 
@@ -364,8 +364,8 @@ Public Class RptMT5051_Out_A
 
     Private Sub RptMT5051_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
 
-        ' Ends the report once mintI passes the last row index allowed by mintDitailMax.
-        If Me.mintI > mintDitailMax - 1 Then
+        ' Ends the report once mintI passes the last row index allowed by mintDetailMax.
+        If Me.mintI > mintDetailMax - 1 Then
             eArgs.EOF = True
         Else
             Row_M = ModMT5051_Main.gdtbMain_Disp.Rows(Me.mintI)
@@ -516,47 +516,47 @@ Public Class RptMT5051_Out_A
 
     Private Sub sub検索条件設定処理()
 
-        Dim dtbTilte_New As DataTable '画面で指定されたデータをコピーする
-        Dim dtbretTilte_New As DataTable '格納終了後の開始日付、終了日付を並び替えるため
-        Dim dtvTilte As DataView
+        Dim dtbTitle_New As DataTable '画面で指定されたデータをコピーする
+        Dim dtbretTitle_New As DataTable '格納終了後の開始日付、終了日付を並び替えるため
+        Dim dtvTitle As DataView
         Dim intMax As Integer
         Dim strSort As String = " POSY "
 
-        dtbTilte_New = New DataTable
+        dtbTitle_New = New DataTable
 
         ' Creates the five columns with their defaults before any row is added.
-        subdtbTilet_New_Set(dtbTilte_New)
+        subdtbTitle_New_Set(dtbTitle_New)
 
         ' intMax ends as the index of the last added row, which is the row count minus one.
         ' Three conditions give 2; none gives -1, and the loop in Sub検索条件設定 then does not run.
         intMax = -1
 
-        Sub検索条件格納(dtbTilte_New, intMax)
+        Sub検索条件格納(dtbTitle_New, intMax)
 
-        dtvTilte = dtbTilte_New.DefaultView
+        dtvTitle = dtbTitle_New.DefaultView
 
         ' Rows(i) in Sub検索条件設定 ignores the view's sort. The sorted rows are therefore copied
         ' into a clone with the same columns, so the row index follows POSY order. Without
         ' this copy the header slots would follow the loop order of Sub検索条件格納.
-        dtbretTilte_New = dtbTilte_New.Clone
+        dtbretTitle_New = dtbTitle_New.Clone
 
         ' The spaces around POSY are ignored and the direction defaults to ascending, so the
         ' smallest POSY fills the first slot (lbl1).
-        dtvTilte.Sort = strSort
-        For Each drvTilt As DataRowView In dtvTilte
-            dtbretTilte_New.ImportRow(drvTilt.Row)
+        dtvTitle.Sort = strSort
+        For Each drvTitle As DataRowView In dtvTitle
+            dtbretTitle_New.ImportRow(drvTitle.Row)
         Next
 
         ' The unsorted table is cleared and replaced by the sorted copy; only the sorted copy
         ' is passed on.
-        dtbTilte_New.Clear()
-        dtbTilte_New = dtbretTilte_New
+        dtbTitle_New.Clear()
+        dtbTitle_New = dtbretTitle_New
 
         ' intMax is passed by value. It still equals the sorted table's row count minus one,
         ' because every row was imported.
-        Sub検索条件設定(dtbTilte_New, intMax)
+        Sub検索条件設定(dtbTitle_New, intMax)
 
-        dtbTilte_New = Nothing
+        dtbTitle_New = Nothing
 
         ' This local i shadows the class field i, so reusing it here leaves the detail row
         ' counter untouched.
@@ -673,7 +673,7 @@ Public Class RptMT5051_Out_A
     ''' or TOFLAG is never set still reads as an empty string and 0. CStr and CInt in Sub検索条件設定
     ''' therefore never meet DBNull.
     ''' </summary>
-    Private Sub subdtbTilet_New_Set(ByRef dtbtitle As DataTable)
+    Private Sub subdtbTitle_New_Set(ByRef dtbtitle As DataTable)
 
         dtbtitle.Clear()
         dtbtitle.Columns.Add("NAME", GetType(String))
