@@ -41,11 +41,10 @@ Public Class 起動テスト
       Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(gstrBin, "MT5051.exe") & """") With {.UseShellExecute = False}
       Using prc As Process = Process.Start(psi)
         Dim strWin As String = ""
-        For i As Integer = 1 To 100
-          Threading.Thread.Sleep(200)
-          strWin = fncコマンド("xdotool", "search --pid " & prc.Id & " --onlyvisible --name .")
-          If strWin <> "" Then Exit For
-        Next
+        fnc待つ(Function()
+                 strWin = fncコマンド("xdotool", "search --pid " & prc.Id & " --onlyvisible --name .")
+                 Return strWin <> ""
+               End Function)
         Assert.False(prc.HasExited)
         Assert.NotEqual("", strWin)
         fncコマンド("xdotool", "key --window " & strWin.Split(CChar(vbLf))(0) & " Return")
@@ -62,13 +61,6 @@ Public Class 起動テスト
   '**** 閉じた後も F1 が抽出表示に届き、次の F1 で終了する ****
   <Fact>
   Public Sub ダイアログを閉じた後もキーが画面に届く()
-    Dim fnc待つ = Function(fnc As Func(Of Boolean)) As Boolean
-                    For i As Integer = 1 To 100
-                      If fnc() Then Return True
-                      Threading.Thread.Sleep(200)
-                    Next
-                    Return False
-                  End Function
     Dim fnc画面 = Function(strName As String) fncコマンド("xdotool", "search --onlyvisible --maxdepth 2 --name .").Split(CChar(vbLf)) _
                     .Any(Function(strWin) fncコマンド("xdotool", "getwindowname " & strWin).StartsWith(strName))
     Dim sub打鍵 = Sub(strKeys As String)
@@ -145,5 +137,14 @@ Public Class 起動テスト
     Assert.Equal("/tmp/csv_last", obj2.Xml初期設定.XmlCSV_WRITE_PATHLast)
     obj.mcnnMate.Close()
   End Sub
+
+  '**** 条件が満ちるまで待つ（200ms 毎、20 秒まで） ****
+  Private Shared Function fnc待つ(ByVal fnc As Func(Of Boolean)) As Boolean
+    For i As Integer = 1 To 100
+      If fnc() Then Return True
+      Threading.Thread.Sleep(200)
+    Next
+    Return False
+  End Function
 
 End Class
